@@ -66,7 +66,7 @@ Public Class frmMain
             intWWResult = Get_Sys_ORCA2()
 
             'マニュアルの有無
-            mnuHelpManual.Enabled = File.Exists(Get_AppPath() & "\manual.pdf")
+            mnuHelpManual.Enabled = File.Exists(Get_AppPath2() & "\manual.pdf")
 
             '初期値としてシステム日付をセットする
             txtSDay1.Value = Date.Today
