@@ -254,7 +254,11 @@ Public Class frmMain
         'SQL
 
         'DataGridViewに値を設定
+        ' The button stays disabled while Set_Data reads, so a click handled by its DoEvents
+        ' cannot start a second search on the same connection.
+        cmdSearch.Enabled = False
         intWWResult = Me.Set_Data(strWWSql1 & strWWSql2 & strWWSql3 & strWHERE & strWWFrom & strORDER)
+        cmdSearch.Enabled = True
 
     End Sub
 
@@ -802,7 +806,9 @@ Public Class frmMain
 
             'その他集計行
             intWWCol = intWWCol + 1
-            If intWWCol > intWWTblMaxCol Then
+            If intWWCol >= intWWTblMaxCol Then
+                .Page.End()
+                .Page.Begin(sDrName, "1")
                 intWWPage = intWWPage + 1
                 intWWCol = 1
 

@@ -43,6 +43,26 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub Search_clicked_again_while_the_rows_load_is_not_run_twice()
+        Dim objMain As frmMain = Open_Main()
+        Dim blnClicked As Boolean = False
+        ' The second click is posted on the first row, so the load's DoEvents handles it.
+        AddHandler objMain.dgvData.RowsAdded, Sub(sender, e)
+                                                  If blnClicked = False Then
+                                                      blnClicked = True
+                                                      objMain.BeginInvoke(New MethodInvoker(AddressOf objMain.cmdSearch.PerformClick))
+                                                  End If
+                                              End Sub
+
+        objMain.cmdSearch.PerformClick()
+
+        Assert.True(blnClicked)
+        Assert.Empty(strMessages)
+        Assert.Equal(3, objMain.dgvData.Rows.Count)
+        Assert.True(objMain.cmdSearch.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub Search_without_a_server_shows_an_error_until_the_settings_are_mended()
         Dim objMain As frmMain = Open_Main()
         objMain.cmdSearch.PerformClick()
