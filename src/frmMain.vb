@@ -486,7 +486,7 @@ Public Class frmMain
         Dim intWWClm As Integer = 0
 
         Dim intWWSex As Integer = 0
-        Dim strWWBirthday As String
+        Dim strWWSex As String
         Dim strWWDelimiter As String = ""
 
         Dim objWWDGV As DataGridView
@@ -538,11 +538,11 @@ Public Class frmMain
                                 .Rows(intWWGyoCnt).Cells(2).Value = Convert_Tokumei(NpgsqlDataRdr.Item("kananame").ToString.Trim, 2, "◎")
                             End If
 
-                            strWWBirthday = "男"
+                            strWWSex = "男"
                             If NpgsqlDataRdr.Item("sex").ToString = "2" Then
-                                strWWBirthday = "女"
+                                strWWSex = "女"
                             End If
-                            .Rows(intWWGyoCnt).Cells(3).Value = strWWBirthday
+                            .Rows(intWWGyoCnt).Cells(3).Value = strWWSex
 
                             .Rows(intWWGyoCnt).Cells(4).Value = CovertData_YYYYMMDD(NpgsqlDataRdr.Item("HasseiDay").ToString, "")
                             If NpgsqlDataRdr.Item("nyugaikbn").ToString = "1" Then
