@@ -287,17 +287,17 @@ Public Class frmMain
 
         Dim intWWResult As Integer
 
-        Dim intWWidth As Integer
+        Dim intWWClm As Integer
 
         If dgvData.Rows.Count = 0 Then
             Exit Sub
         End If
 
         'CSVでは","をそのまま出力する
-        intWWidth = 7
-        Do While intWWidth < 17
-            dgvData.Columns(intWWidth).DefaultCellStyle.Format = "###0"
-            intWWidth = intWWidth + 1
+        intWWClm = 7
+        Do While intWWClm < 17
+            dgvData.Columns(intWWClm).DefaultCellStyle.Format = "###0"
+            intWWClm = intWWClm + 1
         Loop
 
         'ファイル名を取得する(ファイル保存画面を表示する)
@@ -315,10 +315,10 @@ Public Class frmMain
         End If
 
         ' Restores the on-screen format whether or not a file was saved.
-        intWWidth = 7
-        Do While intWWidth < 17
-            dgvData.Columns(intWWidth).DefaultCellStyle.Format = "#,##0"
-            intWWidth = intWWidth + 1
+        intWWClm = 7
+        Do While intWWClm < 17
+            dgvData.Columns(intWWClm).DefaultCellStyle.Format = "#,##0"
+            intWWClm = intWWClm + 1
         Loop
 
     End Sub
@@ -335,7 +335,7 @@ Public Class frmMain
     ''' </summary>
     Private Function Set_Grid() As Integer
 
-        Dim intWWidth As Integer
+        Dim intWWClm As Integer
 
         'エラーの時は-1を返す
         Set_Grid = 0
@@ -440,10 +440,10 @@ Public Class frmMain
                 .Columns(16).Width = 80
                 .Columns(16).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
 
-                intWWidth = 7
-                Do While intWWidth < 17
-                    dgvData.Columns(intWWidth).DefaultCellStyle.Format = "#,##0"
-                    intWWidth = intWWidth + 1
+                intWWClm = 7
+                Do While intWWClm < 17
+                    dgvData.Columns(intWWClm).DefaultCellStyle.Format = "#,##0"
+                    intWWClm = intWWClm + 1
                 Loop
 
             End With
