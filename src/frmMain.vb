@@ -175,7 +175,7 @@ Public Class frmMain
         Dim sday2 As String
         Dim nday1 As String
         Dim nday2 As String
-        Dim strWWFrom As String = ""
+        Dim strWWGainyu As String = ""
 
         ' Removing '/' turns the picker's short-date text into digits that BETWEEN compares as
         ' text against the stored dates. The picker's date order must match the stored digit
@@ -222,13 +222,13 @@ Public Class frmMain
 
         strWHERE = ""
 
-        strWWFrom = ""
+        strWWGainyu = ""
 
         '外入の条件を作成
         If cmbGainyu.Text = "外来のみ" Then
-            strWWFrom = " AND tbl_syunou_main.nyugaikbn='2'"
+            strWWGainyu = " AND tbl_syunou_main.nyugaikbn='2'"
         ElseIf cmbGainyu.Text = "入院のみ" Then
-            strWWFrom = " AND tbl_syunou_main.nyugaikbn='1'"
+            strWWGainyu = " AND tbl_syunou_main.nyugaikbn='1'"
         End If
 
         'ORDER条件を作成
@@ -257,7 +257,7 @@ Public Class frmMain
         ' The button stays disabled while Set_Data reads, so a click handled by its DoEvents
         ' cannot start a second search on the same connection.
         cmdSearch.Enabled = False
-        intWWResult = Me.Set_Data(strWWSql1 & strWWSql2 & strWWSql3 & strWHERE & strWWFrom & strORDER)
+        intWWResult = Me.Set_Data(strWWSql1 & strWWSql2 & strWWSql3 & strWHERE & strWWGainyu & strORDER)
         cmdSearch.Enabled = True
 
     End Sub
