@@ -658,9 +658,9 @@ Public Class frmMain
         Dim intWWPage As Integer
 
         Dim intWWKenNumUse As Integer
-        Dim intWWTblMaxCol As Integer
+        Dim intWWTblMaxLine As Integer
         Dim intWWOneKen As Integer
-        Dim intWWCol As Integer
+        Dim intWWLine As Integer
 
         Dim strWWRowNum As String
 
@@ -679,12 +679,12 @@ Public Class frmMain
         strWWFileName = Get_AppPath2() & "\入金一覧.xls"
         '各種変数の初期化
         intWWPage = 0           '用紙枚数
-        ' Each page holds 37 detail rows: intWWCol runs from 1 to 37, and a row that reaches 38
+        ' Each page holds 37 detail rows: intWWLine runs from 1 to 37, and a row that reaches 38
         ' starts a new page.
-        intWWTblMaxCol = 38     '明細最大行数
-        ' Starting above intWWTblMaxCol makes the first detail row take the page-setup branch and
+        intWWTblMaxLine = 38    '明細最大行数
+        ' Starting above intWWTblMaxLine makes the first detail row take the page-setup branch and
         ' write the header cells.
-        intWWCol = 40
+        intWWLine = 40
         For intWWTemp = 0 To 10
             intWWGokei(intWWTemp) = 0
         Next
@@ -713,10 +713,10 @@ Public Class frmMain
             For intWWOneKen = 0 To intWWKenNumUse
                 intWWResult = Set_One_Data(intWWOneKen)
 
-                intWWCol = intWWCol + 1
+                intWWLine = intWWLine + 1
 
                 '改ページの判定
-                If intWWCol >= intWWTblMaxCol Then
+                If intWWLine >= intWWTblMaxLine Then
                     ' The first page was begun before the loop, so only later pages end the
                     ' current page and begin another.
                     If intWWPage <> 0 Then
@@ -725,7 +725,7 @@ Public Class frmMain
                     End If
 
                     intWWPage = intWWPage + 1
-                    intWWCol = 1
+                    intWWLine = 1
 
                     '用紙の日付を設定する
                     .Cell("N1").Value = Convert_Date_Wareki(Date.Today, 1)
@@ -735,8 +735,8 @@ Public Class frmMain
 
                 End If
 
-                ' Detail rows start at sheet row 5. intWWCol 1 gives row 5 and 37 gives row 41.
-                intWWRow = intWWCol + 4   '明細行数
+                ' Detail rows start at sheet row 5. intWWLine 1 gives row 5 and 37 gives row 41.
+                intWWRow = intWWLine + 4  '明細行数
                 strWWRowNum = intWWRow.ToString
 
                 '現在の行を印刷する
@@ -805,12 +805,12 @@ Public Class frmMain
             Next
 
             'その他集計行
-            intWWCol = intWWCol + 1
-            If intWWCol >= intWWTblMaxCol Then
+            intWWLine = intWWLine + 1
+            If intWWLine >= intWWTblMaxLine Then
                 .Page.End()
                 .Page.Begin(sDrName, "1")
                 intWWPage = intWWPage + 1
-                intWWCol = 1
+                intWWLine = 1
 
                 '用紙の日付を設定する
                 .Cell("N1").Value = Convert_Date_Wareki(Date.Today, 1)
@@ -820,7 +820,7 @@ Public Class frmMain
 
             End If
 
-            intWWRow = intWWCol + 4
+            intWWRow = intWWLine + 4
             strWWRowNum = intWWRow.ToString
             .Cell("A" + strWWRowNum).Value = ""
             .Cell("B" + strWWRowNum).Value = ""
